@@ -5,7 +5,7 @@ root=$(cd "$(dirname "$0")" && pwd)
 log=$(mktemp)
 FRESH=1 "$root/serve.sh" > "$log" 2>&1 &
 site=$!
-trap 'kill $site 2>/dev/null; wait $site 2>/dev/null; rm -f "$log"' EXIT
+trap 'status=$?; kill $site 2>/dev/null; wait $site 2>/dev/null || true; rm -f "$log"; exit $status' EXIT
 for _ in $(seq 120); do
     curl -s -o /dev/null http://127.0.0.1:8080/Login.aspx && break
     kill -0 $site 2>/dev/null || { cat "$log"; exit 1; }

@@ -2,7 +2,7 @@
 <asp:Content ContentPlaceHolderID="MainContent" runat="server">
   <h1>My profile</h1>
   <asp:Label ID="lbl_Message" runat="server" />
-  <p><asp:Image ID="Img_Profile" runat="server" AlternateText="No picture yet" /></p>
+  <p><asp:Image ID="Img_Profile" runat="server" AlternateText="Profile picture" /></p>
   <p>First name: <asp:Label ID="lb_firstname" runat="server" Text="not given" /></p>
   <p>Last name: <asp:Label ID="lb_lastname" runat="server" Text="not given" /></p>
   <p>Date of birth: <asp:Label ID="lb_dob" runat="server" Text="not given" /></p>
