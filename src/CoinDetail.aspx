@@ -12,14 +12,14 @@
       <asp:BoundField HeaderText="Web page" DataField="WebPage" />
     </Columns>
   </asp:GridView>
-  <asp:SqlDataSource ID="SqlDataSource2" runat="server" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
+  <asp:SqlDataSource ID="SqlDataSource2" runat="server" DataSourceMode="DataReader" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
     SelectCommand="SELECT * FROM Coins WHERE ID = @ID">
     <SelectParameters><asp:QueryStringParameter Name="ID" QueryStringField="ID" /></SelectParameters>
   </asp:SqlDataSource>
 
   <h2>Tags</h2>
   <asp:BulletedList ID="BulletedList1" runat="server" DataSourceID="SqlDataSource3" DataTextField="Tag" EnableViewState="false" />
-  <asp:SqlDataSource ID="SqlDataSource3" runat="server" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
+  <asp:SqlDataSource ID="SqlDataSource3" runat="server" DataSourceMode="DataReader" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
     SelectCommand="SELECT Tags.Tag FROM Tags INNER JOIN CoinsTagJunction ON Tags.ID = CoinsTagJunction.TagsfkID WHERE CoinsTagJunction.CoinsfkID = @ID">
     <SelectParameters><asp:QueryStringParameter Name="ID" QueryStringField="ID" /></SelectParameters>
   </asp:SqlDataSource>
@@ -35,7 +35,7 @@
   <h2>Add tags</h2>
   <p>New tags, separated by commas: <asp:TextBox ID="tb_newTags" runat="server" /></p>
   <asp:CheckBoxList ID="CheckBoxList1" runat="server" DataSourceID="SqlDataSource1" DataTextField="Tag" DataValueField="ID" />
-  <asp:SqlDataSource ID="SqlDataSource1" runat="server" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
+  <asp:SqlDataSource ID="SqlDataSource1" runat="server" DataSourceMode="DataReader" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
     SelectCommand="SELECT ID, Tag FROM Tags" />
   <asp:Button ID="Button2" runat="server" Text="Add the tags" />
 
@@ -47,7 +47,7 @@
       <asp:BoundField HeaderText="Message" DataField="Message" />
     </Columns>
   </asp:GridView>
-  <asp:SqlDataSource ID="CommentsDb" runat="server" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
+  <asp:SqlDataSource ID="CommentsDb" runat="server" DataSourceMode="DataReader" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
     SelectCommand="SELECT Author, Subject, Message FROM Comments WHERE CoinsID = @ID">
     <SelectParameters><asp:QueryStringParameter Name="ID" QueryStringField="ID" /></SelectParameters>
   </asp:SqlDataSource>

@@ -7,6 +7,6 @@
       <asp:BoundField HeaderText="Category" DataField="Category" />
     </Columns>
   </asp:GridView>
-  <asp:SqlDataSource ID="MyCoinsDb" runat="server" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
+  <asp:SqlDataSource ID="MyCoinsDb" runat="server" DataSourceMode="DataReader" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
     SelectCommand="SELECT ID, Title, Category FROM Coins" />
 </asp:Content>

@@ -8,7 +8,7 @@
       <p><%# HttpUtility.HtmlEncode(Eval("VideoDesc")) %></p>
     </ItemTemplate>
   </asp:FormView>
-  <asp:SqlDataSource ID="SqlDataSource2" runat="server" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
+  <asp:SqlDataSource ID="SqlDataSource2" runat="server" DataSourceMode="DataReader" ConnectionString="<%$ ConnectionStrings:CoinsConn %>" ProviderName="<%$ ConnectionStrings:CoinsConn.ProviderName %>"
     SelectCommand="SELECT * FROM Videos WHERE ID = @ID">
     <SelectParameters><asp:QueryStringParameter Name="ID" QueryStringField="ID" /></SelectParameters>
   </asp:SqlDataSource>

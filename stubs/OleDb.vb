@@ -8,6 +8,7 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Friend ReadOnly Inner As Global.Mono.Data.Sqlite.SqliteConnection
+        Friend ReadOnly Commands As New List(Of Global.Mono.Data.Sqlite.SqliteCommand)
 
         Public Sub New(connectionString As String)
             Inner = New Global.Mono.Data.Sqlite.SqliteConnection(connectionString)
@@ -17,7 +18,11 @@ Namespace Global.System.Data.OleDb
             Inner.Open()
         End Sub
 
+        ' OLE DB releases a closed connection whatever commands were made on it, while SQLite keeps
+        ' the file open until their statements end, so they are ended first.
         Public Sub Close()
+            Commands.ForEach(Sub(command) command.Dispose())
+            Commands.Clear()
             Inner.Close()
         End Sub
 
@@ -33,6 +38,7 @@ Namespace Global.System.Data.OleDb
 
         Public Sub New(commandText As String, connection As OleDbConnection)
             Inner = New Global.Mono.Data.Sqlite.SqliteCommand(commandText, connection.Inner)
+            connection.Commands.Add(Inner)
         End Sub
 
         Public Property CommandType As CommandType
