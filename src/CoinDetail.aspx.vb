@@ -49,6 +49,8 @@ Public Class CoinDetail
                 lbl_like.Visible = False
                 img_like.Visible = False
             End If
+            RedChkLike.Close()
+            lk_Con_.Close()
 
 
             ' Displaying the likes
@@ -84,6 +86,8 @@ Public Class CoinDetail
                 lbl_ImageCounts.Text = 0
 
             End If
+            likeddata.Close()
+            lk_Con1.Close()
 
         End If
 
@@ -155,6 +159,8 @@ Public Class CoinDetail
             lbl_PageViews.Text = 0
 
         End If
+        viewddata.Close()
+        lk_Con_2.Close()
 
 
     End Sub
@@ -220,6 +226,7 @@ Public Class CoinDetail
                 addTags.ExecuteNonQuery()
 
             End If
+            checkTagsreader.Close()
             ' Looked up again so the ID is found whether the tag already existed or was just
             ' added.
             tagSearch = New OleDbCommand("SELECT ID FROM  Tags WHERE Tag=@f1", myConn)
@@ -228,6 +235,7 @@ Public Class CoinDetail
             ' If several rows share the text, the first row's ID is used.
             tagsreader.Read()
             fkID = tagsreader.Item("ID")
+            tagsreader.Close()
             addJunction = New OleDbCommand("INSERT INTO CoinsTagJunction (TagsfkID,CoinsfkID) VALUES (@f1,@f2)", myConn)
             addJunction.Parameters.AddWithValue("@f1", fkID)
             addJunction.Parameters.AddWithValue("@f2", coinID)
@@ -354,6 +362,7 @@ Public Class CoinDetail
         command.Parameters.AddWithValue("@f1", CoinID)
         Dim da As New OleDbDataAdapter(command)
         da.Fill(dtCount)
+        myConn.Close()
         ' No ratings yet gives no group row, so stars and label show 0.
         If dtCount.Rows.Count <> 0 Then
             CoinsPageRating = Single.Parse(dtCount.Rows(0)("AverageRating").ToString())

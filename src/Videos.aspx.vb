@@ -38,6 +38,8 @@ Public Class Videos
                 lbl_Videolike.Visible = False
                 img_Videolike.Visible = False
             End If
+            myreader.Close()
+            myconn.Close()
 
         End If
 
@@ -55,6 +57,8 @@ Public Class Videos
         Else
             lbl_VideolikeCounts.Text = 0
         End If
+        likecount.Close()
+        conn.Close()
 
 
         'End of likes
@@ -99,6 +103,8 @@ Public Class Videos
         Else
             lbl_VideoViews.Text = 0
         End If
+        viewReader.Close()
+        conviews.Close()
 
     End Sub
 
@@ -160,6 +166,7 @@ Public Class Videos
 
         dta = New OleDbDataAdapter(cmd)
         dta.Fill(dt)
+        con.Close()
 
         If dt.Rows.Count <> 0 Then
             AverageVideoRating = Single.Parse(dt.Rows(0)("AverageVideoRating").ToString())

@@ -69,6 +69,8 @@ Public Class ViewProfile
                 End If
 
             End If
+            myreader.Close()
+            con.Close()
 
         End If
 

@@ -28,6 +28,7 @@ Public Class CoinTests
         Dim id = anna.AddCoin(Member.Unique("Florin"))
         Assert.Equal("1", Member.Text(anna.GetPage("CoinDetail.aspx?ID=" & id), "lbl_PageViews"))
         Assert.Equal("2", Member.Text(anna.GetPage("CoinDetail.aspx?ID=" & id), "lbl_PageViews"))
+        Assert.Equal(0, Member.DatabaseHandles())
     End Sub
 
     <Fact>

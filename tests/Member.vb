@@ -81,6 +81,16 @@ Public Class Member
         Return Net.WebUtility.HtmlDecode(Regex.Match(page, "id=""ctl00_MainContent_" & id & """[^>]*>([^<]*)<").Groups(1).Value)
     End Function
 
+    ''' <summary>
+    ''' Handles on the database file that the site's server holds open now. A page that closes
+    ''' what it opens leaves none once it is served.
+    ''' </summary>
+    Public Shared Function DatabaseHandles() As Integer
+        Dim server = IO.Directory.GetDirectories("/proc").First(
+            Function(dir) IO.File.Exists(dir & "/cmdline") AndAlso IO.File.ReadAllText(dir & "/cmdline").Contains("fastcgi-mono-server4.exe"))
+        Return IO.Directory.GetFiles(server & "/fd").Count(Function(fd) If(New IO.FileInfo(fd).LinkTarget, "").EndsWith("Coins.db"))
+    End Function
+
     ''' <summary>Adds a coin through AddDiscussion.aspx and returns its ID from the coin list.</summary>
     Public Function AddCoin(title As String, Optional picture As Byte() = Nothing) As String
         PostBack("AddDiscussion.aspx", New Dictionary(Of String, String) From {

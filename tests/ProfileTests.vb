@@ -17,6 +17,7 @@ Public Class ProfileTests
         Dim page = ben.GetPage("ViewProfile.aspx")
         Assert.Equal("Ben", Member.Text(page, "lb_firstname"))
         Assert.Equal("not given", Member.Text(page, "lb_email"))
+        Assert.Equal(0, Member.DatabaseHandles())
         ben.PostBack("ViewProfile.aspx", New Dictionary(Of String, String) From {{"btn_editprofile", "Edit my profile"}})
         Assert.Equal("/UserProfile.aspx", ben.LastUrl)
     End Sub

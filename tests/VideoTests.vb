@@ -28,6 +28,7 @@ Public Class VideoTests
         Assert.Contains("/embed/dQw4w9WgXcQ", page)
         Assert.Equal("1", Member.Text(page, "lbl_VideoViews"))
         Assert.Equal("2", Member.Text(ben.GetPage(url), "lbl_VideoViews"))
+        Assert.Equal(0, Member.DatabaseHandles())
     End Sub
 
     <Fact>
