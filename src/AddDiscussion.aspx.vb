@@ -38,16 +38,18 @@ Public Class AddDiscussion
         conn.Open()
         ' OLE DB binds parameters by position, not name, so they must be added in the column order
         ' of the INSERT.
-        cmd.Parameters.AddWithValue("@f1", "Picture/" + filename)
+        cmd.Parameters.AddWithValue("@f1", If(f_mainpic.HasFile, "Picture/" + filename, CObj(DBNull.Value)))
         cmd.Parameters.AddWithValue("@f2", tb_category.Text)
         cmd.Parameters.AddWithValue("@f3", tb_title.Text)
         cmd.Parameters.AddWithValue("@f4", tb_availability.Text)
         cmd.Parameters.AddWithValue("@f5", tb_desciption.Text)
         cmd.Parameters.AddWithValue("@f6", tb_condition.Text)
         cmd.Parameters.AddWithValue("@f7", tb_webpage.Text)
-        cmd.ExecuteNonQuery()
-
-        conn.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            conn.Close()
+        End Try
 
         ' Redirecting after the insert means refreshing the confirmation page does not post the
         ' form again.

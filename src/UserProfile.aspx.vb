@@ -98,10 +98,13 @@ Public Class UserProfile
         Command.Parameters.AddWithValue("@f8", User.Identity.Name)
         Con.Open()
 
-        Command.ExecuteNonQuery()
-        Command.Dispose()
-        Con.Close()
-        Con.Dispose()
+        Try
+            Command.ExecuteNonQuery()
+        Finally
+            Command.Dispose()
+            Con.Close()
+            Con.Dispose()
+        End Try
         Response.Redirect("ViewProfile.aspx?U_Name=" + User.Identity.Name)
     End Sub
 
