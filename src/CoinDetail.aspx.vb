@@ -1,12 +1,7 @@
-Imports System.Data.SqlClient
-Imports System.Data.Odbc
 Imports System.Web.UI.WebControls
 Imports System.Data.OleDb
 Imports System.Configuration
-Imports System.Web.Configuration
-Imports System.Web.UI.DataVisualization.Charting
 Imports AjaxControlToolkit
-Imports System.Web.UI
 
 
 ''' <summary>

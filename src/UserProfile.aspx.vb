@@ -1,7 +1,6 @@
 Imports System.Data.OleDb
 Imports System.Configuration
 Imports System.Data
-Imports System.Security.Principal
 Public Class UserProfile
     Inherits System.Web.UI.Page
 
