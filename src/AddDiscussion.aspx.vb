@@ -19,8 +19,7 @@ Public Class AddDiscussion
 
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
 
-        Dim uid As Guid = Nothing
-        uid = Guid.NewGuid()
+        Dim uid As Guid = Guid.NewGuid()
         ' A new GUID names each upload, so pictures never overwrite one another, whatever the
         ' original file name.
         Dim filename As String = uid.ToString + ".jpg"

@@ -87,9 +87,6 @@ Public Class CoinDetail
         End If
 
         'This is For the Average Voting Stars
-        Dim lk_Con2 As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
-        Dim CoinsPageRating As Single = 0
-
 
         If IsPostBack = False Then
 
@@ -299,8 +296,6 @@ Public Class CoinDetail
         'rating control event handler.. 
         'it will just save the rating in the database.. no need to 
         'return anything.
-        Dim CoinID As String = Request.Params("ID")
-
         Dim myConn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("Coinsconn").ConnectionString)
         Dim csString As String
 

@@ -66,7 +66,7 @@ Public Class UserProfile
 
             strImage = objHash.ToString + ".jpg"
 
-            strPath = (Request.MapPath("Picture") + "\") + strImage
+            strPath = Request.MapPath("Picture") + "\" + strImage
             fup_RPicture.SaveAs(strPath)
         End If
 

@@ -45,7 +45,7 @@ Public Class Videos
 
         ' Runs on every request, postbacks included; with no row for the video the label shows 0.
         Dim likecounts As String = "SELECT * FROM CoinVideoLikeCount WHERE Videoid=@f30"
-        Dim conn As OleDbConnection = New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
+        Dim conn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
         conn.Open()
         Dim likecommand As OleDbCommand = New OleDbCommand(likecounts, conn)
         likecommand.Parameters.AddWithValue("@f30", Request.Params("ID"))
@@ -65,8 +65,6 @@ Public Class Videos
 
 
 
-        Dim conComment As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
-        Dim Average As Single = 0
         ' The average is bound only on a fresh request; a rating postback keeps the figure already
         ' shown.
         If IsPostBack = False Then
@@ -128,26 +126,25 @@ Public Class Videos
     End Sub
 
     Public Sub RatingControlChanged(ByVal sender As Object, ByVal e As RatingEventArgs)
-        Dim VideoId As String = CType(CType(Request.Params("ID"), String), String)
-        Dim cn As New System.Data.OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("Coinsconn").ConnectionString)
+        Dim cn As New OleDbConnection(ConfigurationManager.ConnectionStrings("Coinsconn").ConnectionString)
         ' Deleting before inserting leaves one rating row per member and video, so a new star
         ' value replaces the old one.
         Dim strSql As String = "DELETE FROM UserVideoRating WHERE Rater=@f1 and CoinVideofkID=@f2"
-        Dim cmd As New System.Data.OleDb.OleDbCommand(strSql, cn)
+        Dim cmd As New OleDbCommand(strSql, cn)
         cn.Open()
         cmd.Parameters.AddWithValue("@f1", User.Identity.Name)
-        cmd.Parameters.AddWithValue("@f2", (Request.Params("ID")))
+        cmd.Parameters.AddWithValue("@f2", Request.Params("ID"))
         cmd.ExecuteNonQuery()
         cn.Close()
         'Perform insertion
 
         strSql = "INSERT INTO UserVideoRating(Rating,Rater,CoinVideofkID) VALUES (@f1,@f2,@f3)"
-        Dim Videocmd As New System.Data.OleDb.OleDbCommand(strSql, cn)
+        Dim Videocmd As New OleDbCommand(strSql, cn)
 
         cn.Open()
         Videocmd.Parameters.AddWithValue("@f1", Ratn_VideoStar.CurrentRating)
         Videocmd.Parameters.AddWithValue("@f2", User.Identity.Name)
-        Videocmd.Parameters.AddWithValue("@f3", (Request.Params("ID")))
+        Videocmd.Parameters.AddWithValue("@f3", Request.Params("ID"))
         Videocmd.ExecuteNonQuery()
         cn.Close()
     End Sub
@@ -155,13 +152,13 @@ Public Class Videos
     Sub BindAverageRatingControl()
 
         Dim con As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
-        Dim Videoid As String = CType(CType(Request.Params("ID"), String), String)
+        Dim Videoid As String = Request.Params("ID")
         Dim AverageVideoRating As Single = 0
         Dim dta As OleDbDataAdapter
         Dim dt As New DataTable()
         con.Open()
 
-        Dim cmd As New System.Data.OleDb.OleDbCommand("SELECT UserVideoRating.CoinVideofkID, AVG(Rating) AS AverageVideoRating FROM(UserVideoRating) WHERE CoinVideofkID = @f1  GROUP BY CoinVideofkID", con)
+        Dim cmd As New OleDbCommand("SELECT UserVideoRating.CoinVideofkID, AVG(Rating) AS AverageVideoRating FROM(UserVideoRating) WHERE CoinVideofkID = @f1  GROUP BY CoinVideofkID", con)
         cmd.Parameters.AddWithValue("@f1", Videoid)
 
         dta = New OleDbDataAdapter(cmd)
