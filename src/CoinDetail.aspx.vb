@@ -18,24 +18,24 @@ Public Class CoinDetail
 
         ' This is for the like button
         If IsPostBack = False Then
-            Dim lk_Con_ As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
-            lk_Con_.Open()
+            Dim likeCheckConn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
+            likeCheckConn.Open()
 
             ' If User already likes, display else don't show the like button
             Dim chkLike As String
             ' OleDb binds parameters by position, not name, so the AddWithValue calls must follow
             ' the order of the placeholders.
             chkLike = "SELECT * FROM CoinsLike WHERE CoinsImageLike = @f1 AND Reader = @f2"
-            Dim RdChk As OleDbCommand
-            RdChk = New OleDbCommand(chkLike, lk_Con_)
-            RdChk.Parameters.AddWithValue("@f1", Request.Params("ID"))
-            RdChk.Parameters.AddWithValue("@f2", User.Identity.Name)
-            Dim RedChkLike As OleDbDataReader
+            Dim chkLikeCmd As OleDbCommand
+            chkLikeCmd = New OleDbCommand(chkLike, likeCheckConn)
+            chkLikeCmd.Parameters.AddWithValue("@f1", Request.Params("ID"))
+            chkLikeCmd.Parameters.AddWithValue("@f2", User.Identity.Name)
+            Dim chkLikeReader As OleDbDataReader
 
-            RedChkLike = RdChk.ExecuteReader()
+            chkLikeReader = chkLikeCmd.ExecuteReader()
 
             ' Any row means this user already likes this coin, so the button is hidden.
-            If (RedChkLike.HasRows) Then
+            If (chkLikeReader.HasRows) Then
                 Btn_like.Visible = False
                 lbl_like.Visible = True
                 img_like.Visible = True
@@ -44,25 +44,25 @@ Public Class CoinDetail
                 lbl_like.Visible = False
                 img_like.Visible = False
             End If
-            RedChkLike.Close()
-            lk_Con_.Close()
+            chkLikeReader.Close()
+            likeCheckConn.Close()
 
 
             ' Displaying the likes
 
-            Dim CommQuery As String
-            CommQuery = "SELECT * FROM CoinLikeCount WHERE CoinsImageLike=@f30"
+            Dim likeCountQuery As String
+            likeCountQuery = "SELECT * FROM CoinLikeCount WHERE CoinsImageLike=@f30"
 
-            Dim lk_Con1 As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
-            lk_Con1.Open()
+            Dim likeCountConn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
+            likeCountConn.Open()
 
-            Dim DiscussCmd As OleDbCommand
-            DiscussCmd = New OleDbCommand(CommQuery, lk_Con1)
+            Dim likeCountCmd As OleDbCommand
+            likeCountCmd = New OleDbCommand(likeCountQuery, likeCountConn)
 
-            DiscussCmd.Parameters.AddWithValue("@f30", Request.Params("ID"))
+            likeCountCmd.Parameters.AddWithValue("@f30", Request.Params("ID"))
 
             Dim likeddata As OleDbDataReader
-            likeddata = DiscussCmd.ExecuteReader()
+            likeddata = likeCountCmd.ExecuteReader()
 
 
 
@@ -82,7 +82,7 @@ Public Class CoinDetail
 
             End If
             likeddata.Close()
-            lk_Con1.Close()
+            likeCountConn.Close()
 
         End If
 
@@ -103,11 +103,11 @@ Public Class CoinDetail
         pageViews = "INSERT INTO CoinPageViews (DiscussionID,DiscussionViewer)" + _
         " VALUES (@f1,@f2)"
 
-        Dim lk_Con As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
-        lk_Con.Open()
+        Dim viewConn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
+        viewConn.Open()
 
         Dim DiscussViewCmd As OleDbCommand
-        DiscussViewCmd = New OleDbCommand(pageViews, lk_Con)
+        DiscussViewCmd = New OleDbCommand(pageViews, viewConn)
 
         DiscussViewCmd.Parameters.AddWithValue("@f1", Request.Params("ID"))
         DiscussViewCmd.Parameters.AddWithValue("@f2", User.Identity.Name)
@@ -119,24 +119,24 @@ Public Class CoinDetail
 
 
         'Getting the Page View Count.
-        lk_Con.Close()
+        viewConn.Close()
         DiscussViewCmd.Dispose()
-        lk_Con.Dispose()
+        viewConn.Dispose()
 
 
-        Dim CommQuery2 As String
-        CommQuery2 = "SELECT * FROM PageViewQuery WHERE DiscussionID=@f20"
+        Dim viewCountQuery As String
+        viewCountQuery = "SELECT * FROM PageViewQuery WHERE DiscussionID=@f20"
 
-        Dim lk_Con_2 As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
-        lk_Con_2.Open()
+        Dim viewCountConn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
+        viewCountConn.Open()
 
-        Dim DiscussCmd2 As OleDbCommand
-        DiscussCmd2 = New OleDbCommand(CommQuery2, lk_Con_2)
+        Dim viewCountCmd As OleDbCommand
+        viewCountCmd = New OleDbCommand(viewCountQuery, viewCountConn)
 
-        DiscussCmd2.Parameters.AddWithValue("@f20", Request.Params("ID"))
+        viewCountCmd.Parameters.AddWithValue("@f20", Request.Params("ID"))
 
         Dim viewddata As OleDbDataReader
-        viewddata = DiscussCmd2.ExecuteReader()
+        viewddata = viewCountCmd.ExecuteReader()
 
         ' Only the first row's count is shown.
         viewddata.Read()
@@ -152,7 +152,7 @@ Public Class CoinDetail
 
         End If
         viewddata.Close()
-        lk_Con_2.Close()
+        viewCountConn.Close()
 
 
     End Sub

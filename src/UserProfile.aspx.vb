@@ -61,10 +61,10 @@ Public Class UserProfile
         If fup_RPicture.HasFile Then
             ' A new GUID names the file so uploads from different members do not overwrite each
             ' other.
-            Dim objHash As Guid = Guid.NewGuid
+            Dim objGuid As Guid = Guid.NewGuid
             Dim strPath As String
 
-            strImage = objHash.ToString + ".jpg"
+            strImage = objGuid.ToString + ".jpg"
 
             strPath = Request.MapPath("Picture") + "\" + strImage
             fup_RPicture.SaveAs(strPath)
