@@ -296,7 +296,7 @@ Public Class CoinDetail
         'rating control event handler.. 
         'it will just save the rating in the database.. no need to 
         'return anything.
-        Dim myConn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("Coinsconn").ConnectionString)
+        Dim myConn As OleDbConnection = New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
         Dim csString As String
 
         'For user rating Users can only rate 1 time and even 

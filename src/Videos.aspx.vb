@@ -126,7 +126,7 @@ Public Class Videos
     End Sub
 
     Public Sub RatingControlChanged(ByVal sender As Object, ByVal e As RatingEventArgs)
-        Dim cn As New OleDbConnection(ConfigurationManager.ConnectionStrings("Coinsconn").ConnectionString)
+        Dim cn As New OleDbConnection(ConfigurationManager.ConnectionStrings("CoinsConn").ConnectionString)
         ' Deleting before inserting leaves one rating row per member and video, so a new star
         ' value replaces the old one.
         Dim strSql As String = "DELETE FROM UserVideoRating WHERE Rater=@f1 and CoinVideofkID=@f2"
