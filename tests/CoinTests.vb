@@ -1,4 +1,4 @@
-' Jobs 2 to 8: the coin list, adding a coin, its page, likes, ratings, tags and comments.
+' The coin list, adding a coin, its page, likes, ratings, tags and comments.
 Public Class CoinTests
 
     <Fact>

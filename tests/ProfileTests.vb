@@ -1,4 +1,4 @@
-' Jobs 1, 14 and 15: sign in, view one's profile, edit it.
+' Signing in, viewing one's profile, editing it.
 Public Class ProfileTests
 
     <Fact>

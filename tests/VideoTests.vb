@@ -1,4 +1,4 @@
-' Jobs 9 to 13: adding a video, the gallery, a video's page, likes and ratings.
+' Adding a video, the gallery, a video's page, likes and ratings.
 Public Class VideoTests
 
     <Fact>
