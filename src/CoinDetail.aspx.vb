@@ -196,7 +196,7 @@ Public Class CoinDetail
         Dim newT = tb_newTags.Text
         ' "a,,b" splits into "a", "", "b"; pieces are not trimmed, so " b" and "b" are different
         ' tags.
-        Dim newTagsArray() As String = newT.Split(New [Char]() {","c})
+        Dim newTagsArray() As String = newT.Split(New Char() {","c})
 
         For Each newtag As String In newTagsArray
             If newtag = "" Then Continue For
